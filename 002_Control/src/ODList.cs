@@ -36,7 +36,9 @@ namespace Control
 
 		public ODList() : base()
 		{
-			m_Items = new ODItems(this);
+			// Mono's ListBox constructor already asked CreateItemCollection for the collection.
+			if (m_Items == null)
+				m_Items = new ODItems(this);
 			// Variable mode makes the list box raise MeasureItem for each entry, so entries can
 			// differ in height.
 			this.DrawMode = DrawMode.OwnerDrawVariable;
@@ -46,6 +48,13 @@ namespace Control
 
 		public ODItems Items => m_Items;
 
+		protected override ListBox.ObjectCollection CreateItemCollection()
+		{
+			if (m_Items == null)
+				m_Items = new ODItems(this);
+			return m_Items;
+		}
+
 		// Methods
 
 		protected override void OnDrawItem(DrawItemEventArgs e)
@@ -54,6 +63,7 @@ namespace Control
 			try
 			{
 				base.OnDrawItem(e);
+				DrawItemEvent?.Invoke(this, e);
 				if (e.Index < 0)
 					return;
 
@@ -64,7 +74,9 @@ namespace Control
 				Image image = ((ODItem)m_Items[e.Index]).Image;
 				if (image != null)
 				{
-					Brush textureBrush = new TextureBrush(image);
+					TextureBrush textureBrush = new TextureBrush(image);
+					// The texture starts at the row's image cell, not at the list's corner.
+					textureBrush.TranslateTransform(e.Bounds.Left + 2, e.Bounds.Top);
 					imageWidth = image.Width;
 					e.Graphics.FillRectangle(textureBrush, e.Bounds.Left + 2, e.Bounds.Top, imageWidth, image.Height);
 				}
@@ -99,6 +111,7 @@ namespace Control
 			try
 			{
 				base.OnMeasureItem(e);
+				MeasureItemEvent?.Invoke(this, e);
 				// Measuring can be asked for before any entry exists; leaving the default height
 				// avoids indexing an empty collection.
 				if (m_Items.Count == 0)

@@ -17,7 +17,8 @@ Namespace Control.DALDADEX.ODListControl
 
         Public Sub New()
             MyBase.New()
-            _Items = New ODItems(Me)
+            ' Mono's ListBox constructor already asked CreateItemCollection for the collection.
+            If _Items Is Nothing Then _Items = New ODItems(Me)
             ' Variable owner draw makes the ListBox ask OnMeasureItem for each row's height.
             MyBase.DrawMode = Windows.Forms.DrawMode.OwnerDrawVariable
         End Sub
@@ -49,6 +50,7 @@ Namespace Control.DALDADEX.ODListControl
 
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)> _
       Protected Overrides Function CreateItemCollection() As System.Windows.Forms.ListBox.ObjectCollection
+            If _Items Is Nothing Then _Items = New ODItems(Me)
             Return _Items
         End Function
 
