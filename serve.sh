@@ -6,11 +6,15 @@ set -eu
 here=$(cd "$(dirname "$0")" && pwd)
 run=$here/obj/serve
 if [ "${1:-}" = stop ]; then
-  [ -f "$run/nginx.pid" ] && kill "$(cat "$run/nginx.pid")" || true
-  [ -f "$run/fastcgi.pid" ] && kill "$(cat "$run/fastcgi.pid")" || true
+  for pid in $(cat "$run"/*.pid 2>/dev/null); do
+    kill "$pid" 2>/dev/null || continue
+    # Wait until its ports are free for the next start.
+    for _ in $(seq 50); do kill -0 "$pid" 2>/dev/null && sleep 0.2; done
+  done
   rm -f "$run"/*.pid
   exit 0
 fi
+bash "$0" stop
 mkdir -p "$run"
 cat > "$run/nginx.conf" <<CONF
 pid $run/nginx.pid;
