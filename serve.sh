@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
-# Serves PelvoTra (004) at http://localhost/PelvoTra/Service1.asmx, and the stub of stubs/ at
-# http://localhost/TALRONORWebServiceBasic/Service1.asmx, through Debian's fastcgi-mono-server4
-# behind nginx, in the background; `bash serve.sh stop` ends both.
+# Serves PelvoTra (004) at http://localhost/PelvoTra/Service1.asmx, and the stubs of stubs/ at
+# http://localhost/TALRONORWebServiceBasic/Service1.asmx and
+# http://localhost:81/PelvoTra/Service1.asmx, through Debian's fastcgi-mono-server4 behind nginx,
+# in the background; `bash serve.sh stop` ends both.
 set -eu
 here=$(cd "$(dirname "$0")" && pwd)
 run=$here/obj/serve
@@ -24,6 +25,7 @@ http {
   access_log off;
   server {
     listen 127.0.0.1:80;
+    listen 127.0.0.1:81;
     location / {
       include /etc/nginx/fastcgi_params;
       fastcgi_param PATH_INFO "";
@@ -33,8 +35,10 @@ http {
   }
 }
 CONF
-fastcgi-mono-server4 --socket=tcp:127.0.0.1:9010 \
-  --applications="*:80:/PelvoTra:$here/004_PelvoTra/src,*:80:/TALRONORWebServiceBasic:$here/stubs/TALRONORWebServiceBasic" >"$run/fastcgi.log" 2>&1 &
+apps="*:80:/PelvoTra:$here/004_PelvoTra/src"
+apps+=",*:80:/TALRONORWebServiceBasic:$here/stubs/TALRONORWebServiceBasic"
+apps+=",*:81:/PelvoTra:$here/stubs/PelvoTraPublicKey"
+fastcgi-mono-server4 --socket=tcp:127.0.0.1:9010 --applications="$apps" >"$run/fastcgi.log" 2>&1 &
 echo $! > "$run/fastcgi.pid"
 nginx -c "$run/nginx.conf"
 # The host answers once Mono has started and compiled the service.
