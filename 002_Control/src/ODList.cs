@@ -48,14 +48,14 @@ namespace Control
 
 		public ODItems Items => m_Items;
 
+		// Methods
+
 		protected override ListBox.ObjectCollection CreateItemCollection()
 		{
 			if (m_Items == null)
 				m_Items = new ODItems(this);
 			return m_Items;
 		}
-
-		// Methods
 
 		protected override void OnDrawItem(DrawItemEventArgs e)
 		{
