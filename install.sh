@@ -4,4 +4,4 @@
 set -eu
 export DEBIAN_FRONTEND=noninteractive
 apt-get update
-apt-get install -y mono-devel mono-fastcgi-server4 nginx-light xvfb xdotool curl
+apt-get install -y mono-devel mono-fastcgi-server4 nginx-light xvfb xauth xdotool curl
