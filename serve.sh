@@ -28,7 +28,6 @@ http {
     listen 127.0.0.1:81;
     location / {
       include /etc/nginx/fastcgi_params;
-      fastcgi_param PATH_INFO "";
       fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
       fastcgi_pass 127.0.0.1:9010;
     }
