@@ -10,11 +10,10 @@ Public Class Asymmetric
 
         Dim cipher() As Byte = RSA.Decrypt(stringToByteArray(str), False)
 
-        Dim sb As New StringBuilder
+        Dim sb As New StringBuilder(Encoding.UTF8.GetString(cipher))
         For i = 0 To cipher.Length - 1
 
             Console.WriteLine(cipher(i))
-            sb.Append([Convert].ToChar(cipher(i)))
         Next
 
         Console.WriteLine(sb)

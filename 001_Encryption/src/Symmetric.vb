@@ -61,15 +61,8 @@ End Class
 
 Module Module1
     Public Function stringcharToByteArray(ByVal str As String) As Byte()
-        Dim strArray() As Char = str.ToCharArray
-        Dim bytes(strArray.Length - 1) As Byte
-        Dim temp As Integer
-
-        For temp = 0 To strArray.Length - 1
-            bytes(temp) = [Convert].ToByte(strArray(temp))
-        Next
-
-        Return bytes
+        ' UTF-8, so that characters above code 255 fit too.
+        Return Encoding.UTF8.GetBytes(str)
     End Function
     Public Function stringToByteArray(ByVal str As String) As Byte()
         Dim strArray() As String = str.Split(CChar(" "))

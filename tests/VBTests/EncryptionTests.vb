@@ -21,5 +21,8 @@ Public Class EncryptionTests
         Dim asymmetric As New Encryption.Asymmetric
         Dim cipher As String = asymmetric.Encrypt("secret", rsa.ToXmlString(False))
         Assert.Equal("secret", asymmetric.Decrypt(cipher, rsa.ToXmlString(True)))
+        ' Characters above code 255.
+        cipher = asymmetric.Encrypt("пароль", rsa.ToXmlString(False))
+        Assert.Equal("пароль", asymmetric.Decrypt(cipher, rsa.ToXmlString(True)))
     End Sub
 End Class
