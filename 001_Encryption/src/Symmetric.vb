@@ -57,6 +57,14 @@ Public Class Symmetric
             Console.WriteLine(ex.ToString)
         End Try
     End Function
+
+    ' A key and an IV of 16 characters each for one user's messages, derived from the user's
+    ' password and salted with a hash of the user ID, so that only who knows the password reads them.
+    Public Function KeyFromPassword(ByVal password As String, ByVal userID As String) As String()
+        Dim salt() As Byte = SHA256.Create().ComputeHash(Encoding.UTF8.GetBytes(userID))
+        Dim derive As New Rfc2898DeriveBytes(password, salt, 10000)
+        Return New String() {Convert.ToBase64String(derive.GetBytes(12)), Convert.ToBase64String(derive.GetBytes(12))}
+    End Function
 End Class
 
 Module Module1

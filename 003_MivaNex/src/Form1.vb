@@ -76,10 +76,10 @@ Public Class Form1
         Dim userInfo As New WebserviceEncryption.UserInfo    'use this for web reference
         Dim asymmetric As New Encryption.Asymmetric
         Dim symmetric As New Encryption.Symmetric
-        Dim key As String = "1234567890123456"
+        Dim key() As String = symmetric.KeyFromPassword(txtPassword2.Text, txtUserID2.Text)
         userInfo.UserID = txtUserID2.Text
         userInfo.Password = asymmetric.Encrypt(txtPassword2.Text, ehService.getPublicKey())
         ehService.UserInfoValue = userInfo
-        lblBalance2.Text = symmetric.Decrypt(ehService.getBalance(), key, key)
+        lblBalance2.Text = symmetric.Decrypt(ehService.getBalance(), key(0), key(1))
     End Sub
 End Class

@@ -83,6 +83,8 @@ Public Class Service1
     <WebMethod()> _
     Public Function getPublicKey() As String
         Dim rsa As RSACryptoServiceProvider
+        ' One request at a time makes the key pair, so no client gets a key that another replaces.
+        Application.Lock()
         If Not Application("KeyAccessed") Then
             ' must create Key
             rsa = New RSACryptoServiceProvider
@@ -96,6 +98,7 @@ Public Class Service1
             Application("privateKey") = prikey
             Application("KeyAccessed") = True
         End If
+        Application.UnLock()
         getPublicKey = Application("publicKey")
     End Function
 
@@ -107,7 +110,7 @@ Public Class Service1
         Dim PrivateKey As String = Application("privateKey")
         Dim decryptedPassword As String = l_asymmetric.Decrypt(password, PrivateKey)
 
-        If UserID = "demouser" And decryptedPassword = "secret" Then
+        If UserID = WebConfigurationManager.AppSettings("UserID") And decryptedPassword = WebConfigurationManager.AppSettings("Password") Then
             Login = True
         Else
             Login = False
@@ -121,15 +124,17 @@ Public Class Service1
 
         Dim l_asymmetric As Encryption.Asymmetric
         l_asymmetric = New Asymmetric
-        Dim l_EncryptionKey As String = "1234567890123456"
+        Dim l_password As String = l_asymmetric.Decrypt(userLogin.Password, Application("privateKey"))
 
         Dim l_symmetric As Encryption.Symmetric
         l_symmetric = New Symmetric
+        ' The answer is encrypted with a key from the password that the client sent.
+        Dim l_EncryptionKey() As String = l_symmetric.KeyFromPassword(l_password, userLogin.UserID)
 
-        If userLogin.UserID = "demouser" And l_asymmetric.Decrypt(userLogin.Password, Application("privateKey")) = "secret" Then
-            getBalance = l_symmetric.Encrypt("Your balance is currently $1000000", l_EncryptionKey, l_EncryptionKey)
+        If userLogin.UserID = WebConfigurationManager.AppSettings("UserID") And l_password = WebConfigurationManager.AppSettings("Password") Then
+            getBalance = l_symmetric.Encrypt("Your balance is currently $1000000", l_EncryptionKey(0), l_EncryptionKey(1))
         Else
-            getBalance = l_symmetric.Encrypt("Wrong password, dude!", l_EncryptionKey, l_EncryptionKey)
+            getBalance = l_symmetric.Encrypt("Wrong password, dude!", l_EncryptionKey(0), l_EncryptionKey(1))
         End If
 
     End Function

@@ -2,7 +2,6 @@ Imports MivaNex.localhost
 
 ' Runs against the served PelvoTra (serve.sh), through 008's proxy.
 Public Class PelvoTraTests
-    Const Key As String = "1234567890123456"
     Private ReadOnly service As New Service1
     Private ReadOnly asymmetric As New Encryption.Asymmetric
     Private ReadOnly publicKey As String = service.getPublicKey()
@@ -26,6 +25,8 @@ Public Class PelvoTraTests
     <InlineData("guess", "Wrong password, dude!")>
     Public Sub GetBalanceAnswersEncrypted(password As String, expected As String)
         service.UserInfoValue = New UserInfo With {.UserID = "demouser", .Password = asymmetric.Encrypt(password, publicKey)}
-        Assert.Equal(expected, New Encryption.Symmetric().Decrypt(service.getBalance(), Key, Key))
+        ' Only the key from the password that was sent reads the answer.
+        Dim key() As String = New Encryption.Symmetric().KeyFromPassword(password, "demouser")
+        Assert.Equal(expected, New Encryption.Symmetric().Decrypt(service.getBalance(), key(0), key(1)))
     End Sub
 End Class
