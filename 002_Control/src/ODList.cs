@@ -68,7 +68,7 @@ namespace Control
 					return;
 
 				// draw white background
-				e.Graphics.FillRectangle(new SolidBrush(Color.White), e.Bounds.Left, e.Bounds.Top, e.Bounds.Width, e.Bounds.Height);
+				e.Graphics.FillRectangle(Brushes.White, e.Bounds.Left, e.Bounds.Top, e.Bounds.Width, e.Bounds.Height);
 
 				// Paint the item's Image on the left side
 				Image image = ((ODItem)m_Items[e.Index]).Image;
@@ -79,18 +79,20 @@ namespace Control
 					textureBrush.TranslateTransform(e.Bounds.Left + 2, e.Bounds.Top);
 					imageWidth = image.Width;
 					e.Graphics.FillRectangle(textureBrush, e.Bounds.Left + 2, e.Bounds.Top, imageWidth, image.Height);
+					textureBrush.Dispose();
 				}
 
 				// Selected is a flag that can combine with others like Focus, so it is masked
 				// rather than compared whole.
 				if (((int)e.State & (int)DrawItemState.Selected) == (int)DrawItemState.Selected)
 				{
-					e.Graphics.FillRectangle(new SolidBrush(Color.FromArgb(128, Color.Blue)), e.Bounds.Left, e.Bounds.Top, e.Bounds.Width, e.Bounds.Height);
+					using (Brush selBrush = new SolidBrush(Color.FromArgb(128, Color.Blue)))
+						e.Graphics.FillRectangle(selBrush, e.Bounds.Left, e.Bounds.Top, e.Bounds.Width, e.Bounds.Height);
 					e.Graphics.DrawRectangle(SystemPens.WindowText, e.Bounds);
 				}
 				else
 				{
-					e.Graphics.DrawRectangle(new Pen(Color.White), e.Bounds);
+					e.Graphics.DrawRectangle(Pens.White, e.Bounds);
 				}
 
 				// Entries are always ODItem, since every Add overload wraps the value before
@@ -117,7 +119,7 @@ namespace Control
 				if (m_Items.Count == 0)
 					return;
 
-				string text = m_Items[e.Index].ToString();
+				string text = ((ODItem)m_Items[e.Index]).UserObject.ToString();
 				SizeF textSize = e.Graphics.MeasureString(text, this.Font);
 				int itemHeight = ((ODItem)m_Items[e.Index]).ItemHeight;
 

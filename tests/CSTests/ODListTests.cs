@@ -12,7 +12,9 @@ public class ODListTests
         {
             var list = new Control.ODList();
             var measured = new List<int>();
+            var drawn = new List<int>();
             list.MeasureItem += (s, e) => measured.Add(e.Index);
+            list.DrawItem += (s, e) => drawn.Add(e.Index);
             form.Controls.Add(list);
             list.Items.Add("text");
             list.Items.Add("image", new Bitmap(20, 20));
@@ -21,6 +23,8 @@ public class ODListTests
             Assert.Equal(3, ((ListBox)list).Items.Count);
             Assert.Equal(32, list.GetItemHeight(2));
             Assert.Contains(2, measured);
+            list.Refresh();
+            Assert.Contains(2, drawn);
         }
     }
 

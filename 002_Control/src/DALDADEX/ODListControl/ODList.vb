@@ -188,7 +188,7 @@ Namespace Control.DALDADEX.ODListControl
             End Get
             Set(ByVal Value As Boolean)
                 MyBase.Sorted = Value
-                Sort()
+                If Value Then Sort()
                 Invalidate()
             End Set
         End Property
@@ -228,7 +228,9 @@ Namespace Control.DALDADEX.ODListControl
 
                     Case &H202 '  WM_LBUTTONUP
 
-                        Dim buf As Byte() = BitConverter.GetBytes((CType(m.LParam, System.IntPtr)).ToInt32)
+                        ' A release left of or above the list gives a 64-bit LParam past Int32, so
+                        ' all of it is read; X and Y stay in its low 32 bits.
+                        Dim buf As Byte() = BitConverter.GetBytes((CType(m.LParam, System.IntPtr)).ToInt64)
                         Dim X As Short = BitConverter.ToInt16(buf, 0)
                         Dim Y As Short = BitConverter.ToInt16(buf, 2)
                         Dim upIndex As Integer = ImageIndexFromPoint(X, Y)
@@ -246,9 +248,9 @@ Namespace Control.DALDADEX.ODListControl
             If n < 0 OrElse n > _Items.Count - 1 Then Return -1
             Dim img As Image = _Items(n).Image
             If Not IsNothing(img) Then
-                ' The hit area is the first image-width pixels of the row, measured from the
-                ' control's left edge.
-                If X < img.Width Then Return n
+                ' The hit area runs from the control's left edge to the image's right edge, which
+                ' OnDrawItem places _Border pixels in.
+                If X < _Border + img.Width Then Return n
             End If
             Return -1
         End Function
