@@ -10,14 +10,14 @@ Public Class Asymmetric
 
         Dim cipher() As Byte = RSA.Decrypt(stringToByteArray(str), False)
 
-        Dim sb As New StringBuilder(Encoding.UTF8.GetString(cipher))
+        Dim plainText As String = Encoding.UTF8.GetString(cipher)
         For i = 0 To cipher.Length - 1
 
             Console.WriteLine(cipher(i))
         Next
 
-        Console.WriteLine(sb)
-        Return sb.ToString
+        Console.WriteLine(plainText)
+        Return plainText
 
     End Function
 
@@ -32,7 +32,7 @@ Public Class Asymmetric
         Dim sb As New StringBuilder
         For i = 0 To cipher.Length - 1
             Console.WriteLine(cipher(i))
-            If Not Equals(i, cipher.Length - 1) Then
+            If i <> cipher.Length - 1 Then
                 sb.Append(cipher(i) & " ")
             Else
                 sb.Append(cipher(i))

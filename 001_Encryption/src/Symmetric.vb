@@ -15,7 +15,6 @@ Public Class Symmetric
             Dim cs As New CryptoStream(ms, rm.CreateDecryptor(strKeys, strIVs), CryptoStreamMode.Read)
             Dim sr As New StreamReader(cs)
             Dim sTmp As String = sr.ReadToEnd
-            sTmp.ToString()
             sr.Close()
 
             Return sTmp
@@ -44,7 +43,7 @@ Public Class Symmetric
             Dim mb() As Byte = ms.ToArray
 
             For temp = 0 To mb.Length - 1
-                If Not Equals(temp, mb.Length - 1) Then
+                If temp <> mb.Length - 1 Then
                     sb.Append(mb(temp) & " ")
                 Else
                     sb.Append(mb(temp))
@@ -78,7 +77,7 @@ Module Module1
         Dim temp As Integer
 
         For temp = 0 To strArray.Length - 1
-            bytes(temp) = [Convert].ToByte(strArray(temp))
+            bytes(temp) = Convert.ToByte(strArray(temp))
         Next
 
         Return bytes
