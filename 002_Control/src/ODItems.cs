@@ -7,13 +7,13 @@ namespace Control
 	{
 		// Fields
 
-		private ODList LB;
+		private ODList m_ListBox;
 
 		// Constructors
 
 		public ODItems(ODList ODList) : base(ODList)
 		{
-			LB = ODList;
+			m_ListBox = ODList;
 		}
 
 		// Methods

@@ -1,8 +1,6 @@
 using System;
 using System.Drawing;
 using System.Windows.Forms;
-using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 
 namespace Control
 {
@@ -84,7 +82,7 @@ namespace Control
 
 				// Selected is a flag that can combine with others like Focus, so it is masked
 				// rather than compared whole.
-				if (((int)e.State & (int)DrawItemState.Selected) == (int)DrawItemState.Selected)
+				if ((e.State & DrawItemState.Selected) == DrawItemState.Selected)
 				{
 					using (Brush selBrush = new SolidBrush(Color.FromArgb(128, Color.Blue)))
 						e.Graphics.FillRectangle(selBrush, e.Bounds.Left, e.Bounds.Top, e.Bounds.Width, e.Bounds.Height);

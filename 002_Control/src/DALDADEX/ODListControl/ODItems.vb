@@ -33,8 +33,7 @@ Namespace Control.DALDADEX.ODListControl
         End Sub
 
         Private Function AddItem(ByVal userObj As Object, ByVal Text As String, ByVal image As Image, ByVal itemHeight As Integer, ByVal Font As Font) As Integer
-            Dim O As Object = New ODItem(userObj, Text, image, itemHeight, Font)
-            Dim result As Integer = MyBase.Add(O)
+            Dim result As Integer = MyBase.Add(New ODItem(userObj, Text, image, itemHeight, Font))
             ' Repaint so the owner-drawn list shows the new row.
             _ListBox.Invalidate()
             Return result

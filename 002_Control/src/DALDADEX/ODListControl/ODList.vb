@@ -80,8 +80,7 @@ Namespace Control.DALDADEX.ODListControl
                     e.Graphics.DrawImage(image, e.Bounds.Left + _Border, e.Bounds.Top + 1 + (e.Bounds.Height - image.Height) \ 2, imageWidth, image.Height)
                 End If
 
-                ' Bit 1 of the state is DrawItemState.Selected.
-                If (CInt(e.State) And 1) = 1 Then
+                If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
                     Dim selBrush As System.Drawing.Brush
                     ' Alpha 92 of 255 lets the image show through. Text is drawn after the fill,
                     ' on top of it.
@@ -221,7 +220,7 @@ Namespace Control.DALDADEX.ODListControl
                     Case &H201 '  WM_LBUTTONDOWN
                         ' LParam packs X in the low 16 bits and Y in the high 16. Reading them as
                         ' signed Short keeps coordinates left of or above the control negative.
-                        Dim buf As Byte() = BitConverter.GetBytes((CType(m.LParam, System.IntPtr)).ToInt32)
+                        Dim buf As Byte() = BitConverter.GetBytes(m.LParam.ToInt32)
                         Dim X As Short = BitConverter.ToInt16(buf, 0)
                         Dim Y As Short = BitConverter.ToInt16(buf, 2)
                         downIndex = ImageIndexFromPoint(X, Y)
@@ -230,7 +229,7 @@ Namespace Control.DALDADEX.ODListControl
 
                         ' A release left of or above the list gives a 64-bit LParam past Int32, so
                         ' all of it is read; X and Y stay in its low 32 bits.
-                        Dim buf As Byte() = BitConverter.GetBytes((CType(m.LParam, System.IntPtr)).ToInt64)
+                        Dim buf As Byte() = BitConverter.GetBytes(m.LParam.ToInt64)
                         Dim X As Short = BitConverter.ToInt16(buf, 0)
                         Dim Y As Short = BitConverter.ToInt16(buf, 2)
                         Dim upIndex As Integer = ImageIndexFromPoint(X, Y)
