@@ -14,12 +14,12 @@ Public Class Form1
 
     Public Function stringcharToByteArray(ByVal str As String) As Byte()
         Dim byteResult As Byte()
-        Dim chractersList() As Char
+        Dim charactersList() As Char
         Dim counter As Integer
-        chractersList = str.ToCharArray
-        ReDim byteResult(CInt(chractersList.Length - 1))
-        For counter = 0 To chractersList.Length - 1
-            byteResult(counter) = Convert.ToByte(chractersList(counter))
+        charactersList = str.ToCharArray
+        ReDim byteResult(charactersList.Length - 1)
+        For counter = 0 To charactersList.Length - 1
+            byteResult(counter) = Convert.ToByte(charactersList(counter))
         Next
         stringcharToByteArray = byteResult
     End Function
@@ -37,15 +37,15 @@ Public Class Form1
     End Function
 
     Private Sub cmdGetBalance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGetBalance.Click
-        Dim s_ As New BasicAuth.Service1     'use this if you are using web reference
+        Dim basicService As New BasicAuth.Service1     'use this if you are using web reference
         Dim credential As New System.Net.NetworkCredential
         credential.UserName = txtUserID.Text
         credential.Password = txtPasswd.Text
         credential.Domain = "staff"
 
-        s_.Credentials = credential
+        basicService.Credentials = credential
         Try
-            lblBalance.Text = "Your balance is :" & s_.getBalance()
+            lblBalance.Text = "Your balance is :" & basicService.getBalance()
 
         Catch ex As System.Net.WebException
             MsgBox("Authentication failed!")
