@@ -68,7 +68,7 @@ Public Class Service1
 
     Public Function stringToByteArray(ByVal str As String) As Byte()
         Dim i As Integer
-        Dim _string As String() = str.Split(CType(" ", Char))
+        Dim _string As String() = str.Split(" "c)
         Dim _value As Byte()
 
         ReDim _value(_string.Length - 1)
